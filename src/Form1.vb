@@ -4,6 +4,7 @@ Public Class Form1
     Dim FileNames() As String = {}
     Dim DestinationFileNames() As String = {}
     Dim RecursiveLevel As Integer
+    Dim EventsAreEnabled As Boolean
 
 #Region " Load/Close/Exit "
     Private Sub Form1_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Me.Load
@@ -24,6 +25,25 @@ Public Class Form1
 
         Cmb_SourceFilePath.SaveRecentFiles("PridaNex_RecentFiles1.txt")
         Cmb_DestinationFolderPath.SaveRecentFiles("PridaNex_RecentFiles2.txt")
+    End Sub
+
+    Private Function AppTitleAndVersion(ByVal text As String) As String
+        Return My.Application.Info.Title & " " & My.Application.Info.Version.ToString(2) & text
+    End Function
+#End Region
+
+#Region " INI "
+    ' The settings file sits beside the recent lists and holds one name=value line per setting.
+    Private Sub Load_INI()
+        Dim path As String = Application.StartupPath + "\PridaNex.ini"
+        If Not File.Exists(path) Then Exit Sub
+        For Each line As String In File.ReadAllLines(path)
+            If line.StartsWith("DifferentFilesOnly=") Then chk_DifferentFilesOnly.Checked = (line.Substring(19) = "True")
+        Next
+    End Sub
+
+    Private Sub Save_INI()
+        File.WriteAllText(Application.StartupPath + "\PridaNex.ini", "DifferentFilesOnly=" & chk_DifferentFilesOnly.Checked.ToString & vbCrLf)
     End Sub
 #End Region
 
