@@ -62,15 +62,16 @@ Public Class Form1
 
     ''' <summary>
     ''' Any path change makes the listed destinations stale, so Replace is disabled until the next
-    ''' search.
+    ''' search. Under Mono a path picked or dropped into these drop-down lists raises
+    ''' SelectedIndexChanged but not TextChanged, so both are handled.
     ''' </summary>
-    Private Sub Cmb_SourceFilePath_TextChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles Cmb_SourceFilePath.TextChanged
+    Private Sub Cmb_SourceFilePath_TextChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles Cmb_SourceFilePath.TextChanged, Cmb_SourceFilePath.SelectedIndexChanged
         lbl_FoundDestinations.Text = "Found destinations"
         btn_Replace.Enabled = False
         txt_FoundFiles.Text = ""
         txt_FoundFiles.Select()
     End Sub
-    Private Sub Cmb_DestinationFolderPath_TextChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles Cmb_DestinationFolderPath.TextChanged
+    Private Sub Cmb_DestinationFolderPath_TextChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles Cmb_DestinationFolderPath.TextChanged, Cmb_DestinationFolderPath.SelectedIndexChanged
         lbl_FoundDestinations.Text = "Found destinations"
         btn_Replace.Enabled = False
         txt_FoundFiles.Text = ""
