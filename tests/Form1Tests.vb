@@ -116,20 +116,15 @@ Public Class Form1Tests
         MakeFile("a/report.txt", "abc")
         Dim sameLength As String = MakeFile("b/report.txt", "abd")
         Dim longer As String = MakeFile("c/report.txt", "abcd")
-        Dim form As Form1 = Start()
-        Dim differentOnly As CheckBox = CType(form.Controls("chk_DifferentFilesOnly"), CheckBox)
-        differentOnly.Checked = True
-        Drop(form, "Cmb_SourceFilePath", source)
-        Drop(form, "Cmb_DestinationFolderPath", Root)
-        Assert.Equal(0, Click(form, "Btn_FindFiles"))
-        Assert.Equal({sameLength, longer}, Found(form))
+        Dim form As Form1 = FindFrom(source)
+        Assert.Equal(3, Found(form).Length)
 
-        differentOnly.Checked = False
+        CType(form.Controls("chk_DifferentFilesOnly"), CheckBox).Checked = True
         Assert.Empty(Found(form))
         Assert.Equal("Found destinations", form.Controls("lbl_FoundDestinations").Text)
         Assert.False(form.Controls("btn_Replace").Enabled)
         Assert.Equal(0, Click(form, "Btn_FindFiles"))
-        Assert.Equal(3, Found(form).Length)
+        Assert.Equal({sameLength, longer}, Found(form))
         form.Close()
     End Sub
 
