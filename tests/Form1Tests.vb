@@ -87,7 +87,7 @@ Public Class Form1Tests
         MakeFile("a/report.doc", "old")
         MakeFile("a/notes.txt", "old")
         Dim form As Form1 = FindFrom(source)
-        Assert.Equal({nested, top}.OrderBy(Function(f) f), Found(form))
+        Assert.Equal({nested, top}, Found(form))
         Assert.Equal("Found destinations ( 2 )", form.Controls("lbl_FoundDestinations").Text)
         Assert.True(form.Controls("btn_Replace").Enabled)
 
