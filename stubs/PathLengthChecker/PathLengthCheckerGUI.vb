@@ -9,7 +9,8 @@ Module PathLengthCheckerGUI
                     Select f.Length.ToString & vbTab & f
         Dim form As New Form With {.Text = "Path length checker - " & folder, .Width = 700, .Height = 400}
         form.Controls.Add(New TextBox With {.Multiline = True, .ReadOnly = True, .WordWrap = False,
-            .ScrollBars = ScrollBars.Both, .Dock = DockStyle.Fill, .Text = String.Join(vbCrLf, lines)})
+            .ScrollBars = ScrollBars.Both, .TabStop = False, .Dock = DockStyle.Fill,
+            .Text = String.Join(vbCrLf, lines)})
         Application.Run(form)
     End Sub
 End Module
