@@ -237,8 +237,8 @@ Public Class Form1
         If file1 = file2 Then Return True
         Dim file1byte As Integer
         Dim file2byte As Integer
-        Dim fs1 As IO.FileStream
-        Dim fs2 As IO.FileStream
+        Dim fs1 As IO.FileStream = Nothing
+        Dim fs2 As IO.FileStream = Nothing
         Try
             fs1 = New IO.FileStream(file1, IO.FileMode.Open, IO.FileAccess.Read)
             fs2 = New IO.FileStream(file2, IO.FileMode.Open, IO.FileAccess.Read)
@@ -260,7 +260,12 @@ Public Class Form1
             fs1.Close()
             fs2.Close()
         Catch
+            ' A file that can't be read counts as different, so it stays listed for replacement.
             txt_FoundFiles.Text &= "ERROR - Can not open file for compare: " + file1 + vbCrLf
+            Return False
+        Finally
+            If fs1 IsNot Nothing Then fs1.Close()
+            If fs2 IsNot Nothing Then fs2.Close()
         End Try
         Return file1byte = file2byte
     End Function
