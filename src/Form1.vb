@@ -276,12 +276,11 @@ Public Class Form1
     Private Sub ReplaceAllFiles()
         ' Stops at the first failed copy. Files already copied stay overwritten, and the remaining
         ' ones are not attempted.
-        Dim count As Integer
-        Dim path2 As String = Cmb_SourceFilePath.Text
+        Dim sourcePath As String = Cmb_SourceFilePath.Text
         Dim newpath As String
         For Each newpath In DestinationFileNames
             Try
-                My.Computer.FileSystem.CopyFile(path2, newpath, True)
+                My.Computer.FileSystem.CopyFile(sourcePath, newpath, True)
             Catch ex As Exception
                 MessageBox.Show("ERROR: Can not write the file: " & newpath & vbCrLf & vbCrLf _
                               & "Please close all open files and retry.", _
