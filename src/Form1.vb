@@ -198,9 +198,7 @@ Public Class Form1
         On Error GoTo 0
         If folders Is Nothing Then folders = New String() {}
         Dim n As Integer
-        Dim f As String
         For n = 0 To folders.Length - 1
-            f = folders(n)
             If RecursiveLevel = 0 Then                  ' Update progress bar only for recursive level zero
                 Dim percent As Integer = 100 * (n + 1) \ folders.Length
                 If percent > 100 Then percent = 100
@@ -213,7 +211,7 @@ Public Class Form1
             ' to this call's value for the next folder, and only the top call ends below zero.
             ' FindFiles resets it before each search.
             RecursiveLevel += 1
-            list.AddRange(GetFilesRecursive(f, wildcard))
+            list.AddRange(GetFilesRecursive(folders(n), wildcard))
         Next
         On Error Resume Next
         list.AddRange(Directory.GetFiles(folder, wildcard))
