@@ -243,8 +243,6 @@ Public Class Form1
 
             ' Different lengths mean different content, so this returns without reading.
             If fs1.Length <> fs2.Length Then
-                fs1.Close()
-                fs2.Close()
                 Return False
             End If
 
@@ -254,9 +252,6 @@ Public Class Form1
                 file1byte = fs1.ReadByte()
                 file2byte = fs2.ReadByte()
             Loop Until (file1byte <> file2byte) Or (file1byte = -1)
-
-            fs1.Close()
-            fs2.Close()
         Catch
             ' A file that can't be read counts as different, so it stays listed for replacement.
             txt_FoundFiles.Text &= "ERROR - Can not open file for compare: " + file1 + vbCrLf
